@@ -147,7 +147,7 @@ Partial Public Class RecommentMedicines
         Dim last As Integer = 0
         For Each m As Match In Regex.Matches(text, Regex.Escape(filter), RegexOptions.IgnoreCase)
             sb.Append(HttpUtility.HtmlEncode(text.Substring(last, m.Index - last)))
-            sb.Append("<span style='color:red'>").Append(HttpUtility.HtmlEncode(filter)).Append("</span>")
+            sb.Append("<span style='color:red'>").Append(HttpUtility.HtmlEncode(m.Value)).Append("</span>")
             last = m.Index + m.Length
         Next
         sb.Append(HttpUtility.HtmlEncode(text.Substring(last)))
