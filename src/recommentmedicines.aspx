@@ -27,8 +27,9 @@
             });
         }
         function lookDoctor(box) {
-            PageMethods.LoadAjax({ Type: 'Doctor', sFilter: box.value, HoCode: '<%= Session["HoCode"] %>', CtrlId: box.id },
-                function (html) { document.getElementById(box.id + 'List').innerHTML = html; });
+            var text = box.value;
+            PageMethods.LoadAjax({ Type: 'Doctor', sFilter: text, HoCode: '<%= Session["HoCode"] %>', CtrlId: box.id },
+                function (html) { if (box.value == text) document.getElementById(box.id + 'List').innerHTML = html; });
         }
         function InsertDoctor(name, code, ctrlId) {
             var hidden = ctrlId == 'txtDocname' ? ['hiddocname', 'hiddoCode'] : ['hdnViewDocName', 'hdnViewDoCode'];
@@ -109,8 +110,8 @@
                         </ItemTemplate>
                         <FooterTemplate></tbody></table></FooterTemplate>
                     </asp:Repeater>
-                    <div id="pager"></div>
                 </div>
+                <div id="pager"></div>
                 <input type="button" id="viewList" runat="server" value="View list" />
                 <input type="button" id="BackButton" runat="server" value="Add" />
                 <input type="button" id="btnPrint" runat="server" value="Print" onclick="window.print()" />
