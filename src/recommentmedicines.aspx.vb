@@ -182,7 +182,7 @@ Partial Public Class RecommentMedicines
             If txtToDate.Value.Trim.Length > 0 Then
                 If _genFn.ConvertToDate(txtToDate.Value.Trim, _InvDtlsTDt, "dd/MM/yyyy") = False Then
                     _genFn.RunScript(Me, "ShowError('Warning','Invalid To Date !');", True)
-                    txtFrmDate.Focus()
+                    txtToDate.Focus()
                     Exit Sub
                 End If
             End If
