@@ -81,7 +81,6 @@ Partial Public Class RecommentMedicines
 
     <WebMethod()> _
     Public Shared Function LoadAjax(ByVal paramData As Dictionary(Of String, String)) As String
-        Dim bl As LabResultBLL = New LabResultBLL
         Dim dTable As DataTable = New DataTable
         Dim strtable As New StringBuilder
 
@@ -89,7 +88,6 @@ Partial Public Class RecommentMedicines
 
         Dim outHtml As String
         Dim sfilter As String = ""
-        Dim ctrlid As String = ""
 
         Try
 

@@ -53,8 +53,4 @@ Namespace Cylaza.Mediware.CAS.Core
                             "@ho", hoCode, "@uscode", userCode, "@module", strModule)
         End Function
     End Class
-
-    ' The page only creates one.
-    Public Class LabResultBLL
-    End Class
 End Namespace
