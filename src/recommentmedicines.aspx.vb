@@ -162,15 +162,15 @@ Partial Public Class RecommentMedicines
             Dim PharmacyStoreBal As PharmacyStoreBLL
             Dim dt As New DataTable
             Dim strDoCode As String
-            Dim _InvDtlsDt As DateTime = Nothing
-            Dim _InvDtlsTDt As DateTime = Nothing
+            Dim _fromDate As DateTime = Nothing
+            Dim _toDate As DateTime = Nothing
 
             Dim strItemCode As String = ""
             hdnEnable.Value = "N"
             Clear()
 
             If txtFrmDate.Value.Trim.Length > 0 Then
-                If _genFn.ConvertToDate(txtFrmDate.Value.Trim, _InvDtlsDt, "dd/MM/yyyy") = False Then
+                If _genFn.ConvertToDate(txtFrmDate.Value.Trim, _fromDate, "dd/MM/yyyy") = False Then
                     _genFn.RunScript(Me, "ShowError('Warning','Invalid From Date !');", True)
                     txtFrmDate.Focus()
                     Exit Sub
@@ -178,14 +178,14 @@ Partial Public Class RecommentMedicines
             End If
 
             If txtToDate.Value.Trim.Length > 0 Then
-                If _genFn.ConvertToDate(txtToDate.Value.Trim, _InvDtlsTDt, "dd/MM/yyyy") = False Then
+                If _genFn.ConvertToDate(txtToDate.Value.Trim, _toDate, "dd/MM/yyyy") = False Then
                     _genFn.RunScript(Me, "ShowError('Warning','Invalid To Date !');", True)
                     txtToDate.Focus()
                     Exit Sub
                 End If
             End If
 
-            If Date.Compare(_InvDtlsDt, _InvDtlsTDt) > 0 Then
+            If Date.Compare(_fromDate, _toDate) > 0 Then
                 _genFn.RunScript(Me, "ShowError('Warning','From Date Cannot be Greater than To Date !');", True)
                 txtFrmDate.Focus()
                 Exit Sub
@@ -203,7 +203,7 @@ Partial Public Class RecommentMedicines
 
             PharmacyStoreBal = New PharmacyStoreBLL
 
-            dt = PharmacyStoreBal.GetDoctorCommentMedicine(_InvDtlsDt, _InvDtlsTDt, strDoCode, strItemCode)
+            dt = PharmacyStoreBal.GetDoctorCommentMedicine(_fromDate, _toDate, strDoCode, strItemCode)
 
             If dt.Rows.Count > 0 Then
 
@@ -230,8 +230,8 @@ Partial Public Class RecommentMedicines
 
         Dim dt As New DataTable
         Dim strDoCode As String
-        Dim _InvDtlsDt As DateTime = Nothing
-        Dim _InvDtlsTDt As DateTime = Nothing
+        Dim _fromDate As DateTime = Nothing
+        Dim _toDate As DateTime = Nothing
 
         Dim strItemCode As String = ""
         strDoCode = ""
@@ -252,7 +252,7 @@ Partial Public Class RecommentMedicines
 
                 strItemCode = e.CommandArgument.ToString()
                 hdndocslno.Value = strItemCode
-                dt = New PharmacyStoreBLL().GetDoctorCommentMedicine(_InvDtlsDt, _InvDtlsTDt, strDoCode, strItemCode)
+                dt = New PharmacyStoreBLL().GetDoctorCommentMedicine(_fromDate, _toDate, strDoCode, strItemCode)
                 If dt.Rows.Count > 0 Then
 
                     If Not IsDBNull(dt.Rows(0)("DOD_ADDEDDT")) Then
