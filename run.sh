@@ -7,9 +7,14 @@ PORT=${PORT:-8080} FCGI_PORT=${FCGI_PORT:-9000} RUN_DIR=${RUN_DIR:-/tmp/pharmacy
 
 command -v mono fastcgi-mono-server4 nginx >/dev/null && [ -x /usr/lib/postgresql/15/bin/postgres ] ||
     { apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y mono-devel mono-fastcgi-server4 nginx-light postgresql; }
-# A pid file left by a server that was killed can name a live process and fool pg_ctlcluster's status.
-pgrep -x postgres >/dev/null || { rm -f /var/lib/postgresql/15/main/postmaster.pid /var/run/postgresql/.s.PGSQL.5432.lock
-    pg_ctlcluster 15 main start; }
+# Wait until the server answers, starting it while none runs: a pid file left by a killed server can name
+# a live process and fool pg_ctlcluster, and a server that is still starting or stopping refuses connections.
+for try in $(seq 30); do
+    pg_isready -q && break
+    pgrep -x -r R,S,D postgres >/dev/null || { rm -f /var/lib/postgresql/15/main/postmaster.pid /var/run/postgresql/.s.PGSQL.5432.lock
+        pg_ctlcluster 15 main start || tail -n 20 /var/log/postgresql/postgresql-15-main.log; }
+    sleep 1
+done
 runuser -u postgres -- psql -q -v ON_ERROR_STOP=1 -c "DROP DATABASE IF EXISTS pharmacy WITH (FORCE)" \
     -c "DROP ROLE IF EXISTS pharmacy" -c "CREATE ROLE pharmacy LOGIN PASSWORD 'pharmacy'" -c "CREATE DATABASE pharmacy OWNER pharmacy"
 PGPASSWORD=pharmacy psql -h localhost -U pharmacy -d pharmacy -q -v ON_ERROR_STOP=1 -f db/schema.sql -f db/data.sql
